@@ -1,5 +1,5 @@
 <%@ Page Title="Untitled Page" Language="VB" MasterPageFile="~/HelpDesk.master" AutoEventWireup="false"
-    CodeFile="SMSAlertRegistrationUpdation.aspx.vb" Inherits="SMSAlertRegistrationUpdation"
+    CodeBehind="SMSAlertRegistrationUpdation.aspx.vb" Inherits="SMSAlertRegistrationUpdation"
     Theme="bank_theme1" %>
 
 <asp:Content ID="Content1" ContentPlaceHolderID="CPH_HelpDesk" runat="server">
