@@ -99,6 +99,11 @@ Partial Public Class SMSAlertRegistrationUpdation
         End Try
     End Sub
 
+    Protected Sub uxAccountdetailsGrid_PageIndexChanging(ByVal sender As Object, ByVal e As GridViewPageEventArgs) Handles uxAccountdetailsGrid.PageIndexChanging
+        uxAccountdetailsGrid.PageIndex = e.NewPageIndex
+        BindAccountGrid()
+    End Sub
+
     Public Sub Gridviewselectchange()
         Dim rowcount As Integer = 0
         For rowcount = 0 To uxAccountdetailsGrid.Rows.Count - 1
