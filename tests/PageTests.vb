@@ -20,8 +20,7 @@ Public Class PageTests
     <Fact>
     Public Sub OpensWithTheCustomersAccountsButTypeCode75AndTheFirstChecked()
         Assert.Equal({"0101-0000001", "0101-0000002", "0102-0000004", "0102-0000005", "0103-0000006"}, page.AccountNumbers)
-        Assert.Equal({0}, page.CheckedRows)
-        Assert.Equal("0101-0000001", page.ObservedAccount)
+        AssertReset()
     End Sub
 
     <Fact>
