@@ -5,7 +5,7 @@ set -e
 cd "$(dirname "$0")"
 root=$PWD run=$PWD/run
 if [ "$1" = stop ]; then
-    for p in "$run"/*.pid; do [ -f "$p" ] && kill "$(cat "$p")" 2>/dev/null; rm -f "$p"; done
+    for p in "$run"/*.pid; do [ -f "$p" ] && { kill "$(cat "$p")" 2>/dev/null || true; }; rm -f "$p"; done
     exit 0
 fi
 dotnet build src/App.vbproj -nologo -v q
