@@ -53,9 +53,9 @@ Partial Public Class SMSAlertRegistrationUpdation
             parameters = New Dictionary(Of String, Object)()
 
             Dim selectedcount As Integer = 0
-            For selectedcount = 0 To uxAccountdetailsGrid.Rows.Count - 1
-                ' Only the first checked row's account is sent. If no row is checked, the new
-                ' empty HiddenField's Value goes out as @p_AccountId.
+            For selectedcount = uxAccountdetailsGrid.Rows.Count - 1 To 0 Step -1
+                ' Only the last checked row's account, the one the label shows, is sent. If no row is
+                ' checked, the new empty HiddenField's Value goes out as @p_AccountId.
                 Dim uxCrselectrdo As RadioButton = CType(uxAccountdetailsGrid.Rows(selectedcount).Cells(0).FindControl("uxCrselectrdo"), RadioButton)
                 If (uxCrselectrdo.Checked = True) Then
                     uxAccountHiddenField = CType(uxAccountdetailsGrid.Rows(selectedcount).Cells(0).FindControl("hidgridaccountId"), HiddenField)

@@ -36,6 +36,11 @@ Public Class Browser
         Post(RadioNames(row))
     End Sub
 
+    ' Checks one more row's radio button without posting, as a browser does when RadioCheck doesn't run.
+    Public Sub Check(ByVal row As Integer)
+        Fields(RadioNames(row)) = "uxCrselectrdo"
+    End Sub
+
     Default Public Property Item(ByVal control As String) As String
         Get
             Return Fields(Prefix & control)

@@ -45,6 +45,7 @@ Public Class PageTests
         AssertReset()
 
         page.Pick(1)
+        page.Check(0)
         page("uxddlrequestforcheque") = "0"
         page.Click("uxUpdate")
         Assert.Equal({"0|1|1|1|1|1|null|null|null|teller1"}, Browser.Registrations(2))
