@@ -32,7 +32,7 @@ Public Class Browser
         For Each name In RadioNames
             Fields.Remove(name)
         Next
-        Fields(RadioNames(row)) = "uxCrselectrdo"
+        Check(row)
         Post(RadioNames(row))
     End Sub
 

@@ -96,7 +96,7 @@ Public Class PageTests
         Assert.Equal("The account does not exist.", page.Board)
         Assert.Equal("60000", page("uxAccountgottingcreditsetlimit"))
 
-        page.Fields("ctl00$CPH_HelpDesk$uxAccountdetailsGrid$ctl02$uxCrselectrdo") = "uxCrselectrdo"
+        page.Check(0)
         page.Fields("ctl00$CPH_HelpDesk$uxAccountdetailsGrid$ctl02$hidgridaccountId") = "999"
         page.Click("uxUpdate")
         Assert.Equal("The account does not exist.", page.Board)
