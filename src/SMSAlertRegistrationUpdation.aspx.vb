@@ -125,7 +125,7 @@ Partial Public Class SMSAlertRegistrationUpdation
             ' An empty limit skips the check. Text that does not parse throws here, and the
             ' message is shown by the caller's Catch. Both limits are checked, so two messages can
             ' appear.
-            If (System.Convert.ToDouble((System.Convert.ToDecimal(uxAccountgottingcreditsetlimit.Text))) < 5000.0) Then
+            If (System.Convert.ToDecimal(uxAccountgottingcreditsetlimit.Text) < 5000.0) Then
                 MessageBox.Show("Enter the minimum amount of 50000.")
                 uxAccountgottingcreditsetlimit.Focus()
                 validationStatus = False
@@ -133,7 +133,7 @@ Partial Public Class SMSAlertRegistrationUpdation
             End If
         End If
         If (String.IsNullOrEmpty(uxAccountgettingdebitsetlimit.Text) = False) Then
-            If (System.Convert.ToDouble((System.Convert.ToDecimal(uxAccountgettingdebitsetlimit.Text))) < 5000.0) Then
+            If (System.Convert.ToDecimal(uxAccountgettingdebitsetlimit.Text) < 5000.0) Then
                 MessageBox.Show("Enter the minimum amount of 50000.")
                 uxAccountgettingdebitsetlimit.Focus()
                 validationStatus = False
@@ -147,7 +147,7 @@ Partial Public Class SMSAlertRegistrationUpdation
         Dim dsAccount As DataSet = CType(Session("HelpDesk_AccountList"), DataSet)
         Dim dv As DataView = New DataView(dsAccount.Tables("Account"))
         ' Accounts with type code 75 are never listed.
-        dv.RowFilter = (String.Format("accounttypecode <>{0}  ", 75))
+        dv.RowFilter = String.Format("accounttypecode <>{0}  ", 75)
         uxAccountdetailsGrid.DataSource = dv
         uxAccountdetailsGrid.DataBind()
         ' This needs at least one bound row. With no rows, Rows(0) throws, and Clear swallows that
@@ -163,12 +163,12 @@ Partial Public Class SMSAlertRegistrationUpdation
 
             ' Each list needs an item with value "1". Otherwise the assignment throws, and the
             ' remaining resets and the grid bind are skipped.
-            uxddlrequestforcheque.SelectedValue = CStr(1)
-            uxddldebitcardpurches.SelectedValue = CStr(1)
-            uxddlchequebookissuealert.SelectedValue = CStr(1)
-            uxddlchequedishonoredalert.SelectedValue = CStr(1)
-            uxddlholdonaccount.SelectedValue = CStr(1)
-            uxddlremoveholdonaccount.SelectedValue = CStr(1)
+            uxddlrequestforcheque.SelectedValue = "1"
+            uxddldebitcardpurches.SelectedValue = "1"
+            uxddlchequebookissuealert.SelectedValue = "1"
+            uxddlchequedishonoredalert.SelectedValue = "1"
+            uxddlholdonaccount.SelectedValue = "1"
+            uxddlremoveholdonaccount.SelectedValue = "1"
 
             uxAccountgottingcreditsetlimit.Text = String.Empty
             uxAccountgettingdebitsetlimit.Text = String.Empty
