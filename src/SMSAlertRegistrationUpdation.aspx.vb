@@ -52,13 +52,12 @@ Partial Public Class SMSAlertRegistrationUpdation
 
             parameters = New Dictionary(Of String, Object)()
 
-            Dim selectedcount As Integer = 0
-            For selectedcount = uxAccountdetailsGrid.Rows.Count - 1 To 0 Step -1
+            For rowIndex As Integer = uxAccountdetailsGrid.Rows.Count - 1 To 0 Step -1
                 ' Only the last checked row's account, the one the label shows, is sent. If no row is
                 ' checked, the new empty HiddenField's Value goes out as @p_AccountId.
-                Dim uxCrselectrdo As RadioButton = CType(uxAccountdetailsGrid.Rows(selectedcount).Cells(0).FindControl("uxCrselectrdo"), RadioButton)
+                Dim uxCrselectrdo As RadioButton = CType(uxAccountdetailsGrid.Rows(rowIndex).Cells(0).FindControl("uxCrselectrdo"), RadioButton)
                 If (uxCrselectrdo.Checked = True) Then
-                    uxAccountHiddenField = CType(uxAccountdetailsGrid.Rows(selectedcount).Cells(0).FindControl("hidgridaccountId"), HiddenField)
+                    uxAccountHiddenField = CType(uxAccountdetailsGrid.Rows(rowIndex).Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     Exit For
                 End If
             Next
@@ -105,11 +104,10 @@ Partial Public Class SMSAlertRegistrationUpdation
     End Sub
 
     Public Sub Gridviewselectchange()
-        Dim rowcount As Integer = 0
-        For rowcount = 0 To uxAccountdetailsGrid.Rows.Count - 1
-            Dim uxCrselectrdo As RadioButton = CType(uxAccountdetailsGrid.Rows(rowcount).Cells(0).FindControl("uxCrselectrdo"), RadioButton)
+        For rowIndex As Integer = 0 To uxAccountdetailsGrid.Rows.Count - 1
+            Dim uxCrselectrdo As RadioButton = CType(uxAccountdetailsGrid.Rows(rowIndex).Cells(0).FindControl("uxCrselectrdo"), RadioButton)
             If (uxCrselectrdo.Checked = True) Then
-                uxlblAccountNumber.Text = uxAccountdetailsGrid.Rows(rowcount).Cells(1).Text
+                uxlblAccountNumber.Text = uxAccountdetailsGrid.Rows(rowIndex).Cells(1).Text
             End If
         Next
     End Sub
